@@ -12,7 +12,7 @@ Public Class clsColorMatrix
             Next
         Next
     End Sub
-    Default Public Overridable Property Item(ByVal r As Integer, ByVal c As Integer) As Single
+    Public Overridable Property Item(ByVal r As Integer, ByVal c As Integer) As Single
         Get
             Return _mat(r, c)
         End Get
