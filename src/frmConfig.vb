@@ -132,9 +132,9 @@ Public Class frmConfig
 			.Clear()
 			' The items are interval seconds, not labels. cboSpeed_Format shows them as text, and
 			' the chosen number is stored as Interval.
-			.Add(9)
-			.Add(6)
-			.Add(3)
+			.Add(clsConfig.UPDATE_SPEED_LOW)
+			.Add(clsConfig.UPDATE_SPEED_MIDDLE)
+			.Add(clsConfig.UPDATE_SPEED_HIGH)
 		End With
 	End Sub
 
@@ -224,11 +224,11 @@ Public Class frmConfig
 			Handles cboSpeed.Format
 		' Any other value keeps the default text of the item.
 		Select Case CInt(e.ListItem)
-			Case 9
+			Case clsConfig.UPDATE_SPEED_LOW
 				e.Value = MSG_UPDATE_SPEED_LOW
-			Case 6
+			Case clsConfig.UPDATE_SPEED_MIDDLE
 				e.Value = MSG_UPDATE_SPEED_MIDDLE
-			Case 3
+			Case clsConfig.UPDATE_SPEED_HIGH
 				e.Value = MSG_UPDATE_SPEED_HIGH
 		End Select
 	End Sub
