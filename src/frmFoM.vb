@@ -134,15 +134,15 @@ Public Class frmFoM
 					.ResetTransform()
 					' Up to a quarter of the picture may hang off the left or top edge. On a 1920
 					' width, a 992 width picture gives x in [-248, 1176).
-					x = _rnd.Next((0 - drawImage.Width) \ 4, _
+					x = _rnd.Next(-drawImage.Width \ 4, _
 								  fadeCopy.Width - (drawImage.Width * 3 \ 4))
-					y = _rnd.Next((0 - drawImage.Height) \ 4, _
+					y = _rnd.Next(-drawImage.Height \ 4, _
 								  fadeCopy.Height - (drawImage.Height * 3 \ 4))
 					.TranslateTransform(x, y)
 					' The angle is 0 to 44 degrees around the top-left corner. The sign flips
 					' after each picture, so tilts alternate.
 					.RotateTransform(_rnd.Next(MAX_PICTURE_ROTATE) * _radSgn)
-					_radSgn = 0 - _radSgn
+					_radSgn = -_radSgn
 					.DrawImage(drawImage, 0, 0, drawImage.Width, drawImage.Height)
 					.Dispose()
 				End With
