@@ -21,17 +21,13 @@ Public Class clsImageFiles
         Set(ByVal value As String)
             _pathName = value
 
-            Dim lstFiles As String()
             With _list
                 .Clear()
 
                 Try
-                    lstFiles = Directory.GetFiles(_pathName, IMAGE_WILD_CARD_JPEG, SearchOption.TopDirectoryOnly)
-                    .AddRange(lstFiles)
-                    lstFiles = Directory.GetFiles(_pathName, IMAGE_WILD_CARD_PNG, SearchOption.TopDirectoryOnly)
-                    .AddRange(lstFiles)
-                    lstFiles = Directory.GetFiles(_pathName, IMAGE_WILD_CARD_BMP, SearchOption.TopDirectoryOnly)
-                    .AddRange(lstFiles)
+                    .AddRange(Directory.GetFiles(_pathName, IMAGE_WILD_CARD_JPEG, SearchOption.TopDirectoryOnly))
+                    .AddRange(Directory.GetFiles(_pathName, IMAGE_WILD_CARD_PNG, SearchOption.TopDirectoryOnly))
+                    .AddRange(Directory.GetFiles(_pathName, IMAGE_WILD_CARD_BMP, SearchOption.TopDirectoryOnly))
                 Catch ex As Exception
                 End Try
             End With
